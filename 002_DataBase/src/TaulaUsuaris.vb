@@ -1,0 +1,213 @@
+Imports System.Data.Common
+
+Public Class TaulaUsuaris
+    Inherits Taula
+
+    Public Function getTotsUsuarisOrdenatsPerCognom() As DataTable
+        Dim dt As DataTable
+        Try
+            'Creem el DataTable que contindrà el resultat de la consulta
+            dt = New DataTable(getNomTaula())
+
+            'Creem i inicialitzem els objectes necessaris per la consulta
+            Dim cn As DbConnection = getDbConnection()
+            Dim cmd As DbCommand = getDbCommand()
+            cmd.CommandText = "SELECT * FROM " & getNomTaula() & " ORDER BY Cognom1, Cognom2, Nom"
+
+            cmd.Connection = cn
+
+            'Creem el Data adapter
+            dt = New DataTable(getNomTaula())
+            Dim da As DbDataAdapter = getDbDataAdapter()
+            da.SelectCommand = cmd
+
+            'Emplenem el DataTable amb el resultat de la consulta
+            da.Fill(dt)
+
+            'Alliberem els recursos de les variables necessàries per la consulta
+            da.Dispose()
+            cmd.Dispose()
+            cn.Dispose()
+        Catch ex As Exception
+            dt = Nothing
+        End Try
+        Return dt
+    End Function
+
+    Public Function addUsuari(ByVal idUsuari As String, ByVal Nom As String, ByVal Cognom1 As String, ByVal Cognom2 As String, ByVal Password As String) As Boolean
+        Try
+            'Creem i inicialitzem els objectes necessaris per la consulta
+            Dim cn As DbConnection = getDbConnection()
+            cn.Open()
+            Dim tr As DbTransaction = cn.BeginTransaction()
+            Dim cmd As DbCommand = getDbCommand()
+            cmd.CommandText = "INSERT INTO " & getNomTaula() & " (idUsuari, Password, Nom, Cognom1, Cognom2) VALUES (@idUsuari, @Password, @Nom, @Cognom1, @Cognom2 )"
+            cmd.Connection = cn
+            cmd.Transaction = tr
+
+            'Creem paràmetres
+            Dim param As DbParameter = getDbParameter()
+            param.ParameterName = "idUsuari"
+            param.Value = idUsuari
+            param.DbType = DbType.String
+            param.Size = 10
+            cmd.Parameters.Add(param)
+
+            param = getDbParameter()
+            param.ParameterName = "Password"
+            param.Value = Password
+            param.DbType = DbType.String
+            param.Size = 8
+            cmd.Parameters.Add(param)
+
+            param = getDbParameter()
+            param.ParameterName = "Nom"
+            param.Value = Nom
+            param.DbType = DbType.String
+            param.Size = 45
+            cmd.Parameters.Add(param)
+
+            param = getDbParameter()
+            param.ParameterName = "Cognom1"
+            param.Value = Cognom1
+            param.DbType = DbType.String
+            param.Size = 45
+            cmd.Parameters.Add(param)
+
+            param = getDbParameter()
+            param.ParameterName = "Cognom2"
+            param.Value = Cognom2
+            param.DbType = DbType.String
+            param.Size = 45
+            cmd.Parameters.Add(param)
+
+            cmd.Prepare()
+
+            'executem el command
+            addUsuari = cmd.ExecuteNonQuery() > 0
+
+            'fem el commit de l'insert
+            tr.Commit()
+
+            'Alliberem els recursos
+            cmd.Dispose()
+            cn.Close()
+            cn.Dispose()
+        Catch ex As Exception
+            LogManager.LogManager.escriuLog("Excepció: " & ex.Message & System.Environment.NewLine & ex.StackTrace)
+            addUsuari = False
+        End Try
+
+    End Function
+
+    Public Function deleteUsuari(ByVal idUsuari As Integer) As Boolean
+        Try
+            'Creem i inicialitzem els objectes necessaris per la consulta
+            Dim cn As DbConnection = getDbConnection()
+            cn.Open()
+            Dim tr As DbTransaction = cn.BeginTransaction()
+            Dim cmd As DbCommand = getDbCommand()
+            cmd.CommandText = "DELETE FROM " & getNomTaula() & " WHERE idUsuari=@idUsuari"
+            cmd.Connection = cn
+            cmd.Transaction = tr
+
+            'Creem paràmetres
+            Dim param As DbParameter = getDbParameter()
+            param.ParameterName = "idUsuari"
+            param.Value = idUsuari
+            param.DbType = DbType.String
+            param.Size = 10
+            cmd.Parameters.Add(param)
+
+            cmd.Prepare()
+
+            'executem el command
+            deleteUsuari = cmd.ExecuteNonQuery() > 0
+
+            'fem el commit de l'esborrat
+            tr.Commit()
+
+            'Alliberem els recursos
+            cmd.Dispose()
+            cn.Close()
+            cn.Dispose()
+        Catch ex As Exception
+            LogManager.LogManager.escriuLog("Excepció: " & ex.Message & System.Environment.NewLine & ex.StackTrace)
+            deleteUsuari = False
+        End Try
+    End Function
+
+    Public Function updateUsuari(ByVal idUsuari As String, ByVal Nom As String, ByVal Cognom1 As String, _
+                        ByVal Cognom2 As String, ByVal Password As String) As Boolean
+        Try
+            'Creem i inicialitzem els objectes necessaris per la consulta
+            Dim cn As DbConnection = getDbConnection()
+            cn.Open()
+            Dim tr As DbTransaction = cn.BeginTransaction()
+            Dim cmd As DbCommand = getDbCommand()
+            cmd.CommandText = "UPDATE " & getNomTaula() & " SET Nom=@Nom, Cognom1=@Cognom1," &
+                                " Cognom2=@Cognom2, Password=@Password WHERE idUsuari=@idUsuari"
+
+            cmd.Connection = cn
+            cmd.Transaction = tr
+
+            'Creem paràmetres
+            Dim param As DbParameter = getDbParameter()
+            param.ParameterName = "idUsuari"
+            param.Value = idUsuari
+            param.DbType = DbType.String
+            param.Size = 10
+            cmd.Parameters.Add(param)
+
+            param = getDbParameter()
+            param.ParameterName = "Nom"
+            param.Value = Nom
+            param.DbType = DbType.String
+            param.Size = 45
+            cmd.Parameters.Add(param)
+
+            param = getDbParameter()
+            param.ParameterName = "Password"
+            param.Value = Password
+            param.DbType = DbType.String
+            param.Size = 8
+            cmd.Parameters.Add(param)
+
+            param = getDbParameter()
+            param.ParameterName = "Cognom1"
+            param.Value = Cognom1
+            param.DbType = DbType.String
+            param.Size = 45
+            cmd.Parameters.Add(param)
+
+
+            param = getDbParameter()
+            param.ParameterName = "Cognom2"
+            param.Value = Cognom2
+            param.DbType = DbType.String
+            param.Size = 45
+            cmd.Parameters.Add(param)
+
+            cmd.Prepare()
+
+            'executem el command
+            updateUsuari = cmd.ExecuteNonQuery() > 0
+
+            'fem el commit de l'actualització
+            tr.Commit()
+
+            'Alliberem els recursos
+            cmd.Dispose()
+            cn.Close()
+            cn.Dispose()
+        Catch ex As Exception
+            LogManager.LogManager.escriuLog("Excepció: " & ex.Message & System.Environment.NewLine & ex.StackTrace)
+            updateUsuari = False
+        End Try
+    End Function
+
+    Protected Overrides Function getNomTaula() As String
+        Return "Usuaris"
+    End Function
+
+End Class

@@ -1,0 +1,58 @@
+Imports System.Windows
+Imports System.Windows.Controls
+
+''' <summary>
+''' Serves both registration and editing. Callers set Alta before showing the form: True adds
+''' records, False updates them.
+''' </summary>
+Public Class Empleat_AltaUsuari
+    Public Alta As Boolean
+    Private Sub Empleat_AltaUsuari_Loaded(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
+        ' Keeps the first 10 characters of the current date and time text. Registering a client
+        ' parses this label back as its date.
+        LData.Content = Mid(DateTime.Parse(Now), 1, 10)
+    End Sub
+
+    Private Sub BCancel_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles BCancel.Click
+        Me.Close()
+    End Sub
+
+    Private Sub BActual_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles BActual.Click
+
+        If Alta Then
+            Dim client2 As New XPAClient.XPAServerProxy.XPAServerClient
+            Dim resposta As Boolean
+            client2.Open()
+
+            ' The user record is added before the employee or client record that shares its
+            ' trimmed ID.
+            resposta = client2.addUsuari(Trim(TB_idUsuari.Text), Trim(TBNom.Text), Trim(TBCognom1.Text), Trim(TBCognom2.Text), Trim(TBPass.Text))
+            If CheckBox1.IsChecked Then
+                resposta = client2.addEmpleat(Trim(TB_idUsuari.Text))
+            Else
+                resposta = client2.addClient(Trim(TB_idUsuari.Text), TBHab.Text, DateTime.Parse(LData.Content))
+            End If
+
+            client2.Close()
+
+            Me.Close()
+
+        Else
+            Dim client2 As New XPAClient.XPAServerProxy.XPAServerClient
+            Dim resposta As Boolean
+            client2.Open()
+
+            resposta = client2.updateUsuari(Trim(TB_idUsuari.Text), Trim(TBNom.Text), Trim(TBCognom1.Text), Trim(TBCognom2.Text), Trim(TBPass.Text))
+            ' Only clients have a room number, so employees need nothing beyond the user update.
+            If Not CheckBox1.IsChecked Then
+                resposta = client2.updateClient(Trim(TB_idUsuari.Text), TBHab.Text)
+            End If
+
+            client2.Close()
+
+            Me.Close()
+        End If
+
+    End Sub
+
+End Class
