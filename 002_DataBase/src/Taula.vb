@@ -36,4 +36,44 @@ Public MustInherit Class Taula
     Protected Function getDbParameter() As System.Data.Common.DbParameter
         Return provider.CreateParameter
     End Function
+
+    ''' <summary>
+    ''' A parameter of the configured provider. Size is set only where it is given, as variable-length
+    ''' parameters need it for Prepare.
+    ''' </summary>
+    Protected Function parametre(ByVal nom As String, ByVal valor As Object, ByVal tipus As DbType, Optional ByVal mida As Integer = 0) As System.Data.Common.DbParameter
+        Dim p As System.Data.Common.DbParameter = getDbParameter()
+        p.ParameterName = nom
+        p.Value = valor
+        p.DbType = tipus
+        If mida > 0 Then p.Size = mida
+        Return p
+    End Function
+
+    ''' <summary>
+    ''' Runs one INSERT, UPDATE or DELETE, prepared, in a transaction of its own. True when it touches
+    ''' at least one row; an exception is logged and gives False.
+    ''' </summary>
+    Protected Function executa(ByVal sql As String, ByVal ParamArray parametres() As System.Data.Common.DbParameter) As Boolean
+        Try
+            Dim con As System.Data.Common.DbConnection = getDbConnection()
+            con.Open()
+            Dim tran As System.Data.Common.DbTransaction = con.BeginTransaction()
+            Dim cmd As System.Data.Common.DbCommand = getDbCommand()
+            cmd.CommandText = sql
+            cmd.Connection = con
+            cmd.Transaction = tran
+            cmd.Parameters.AddRange(parametres)
+            cmd.Prepare()
+            Dim r As Boolean = cmd.ExecuteNonQuery() > 0
+            tran.Commit()
+            cmd.Dispose()
+            con.Close()
+            con.Dispose()
+            Return r
+        Catch ex As Exception
+            escriuLog("Excepció: " & ex.Message & Environment.NewLine & ex.StackTrace)
+            Return False
+        End Try
+    End Function
 End Class
