@@ -95,9 +95,8 @@ Public Class TaulaReservaActivitat
             Dim cmd As DbCommand = getDbCommand()
             Dim cmd2 As DbCommand = getDbCommand()
             ' Runs before the DELETE because the subquery reads Places from the very booking
-            ' row that the DELETE removes. The subquery must give at most one row; more than
-            ' one makes the UPDATE fail, and the Catch rolls back.
-            cmd2.CommandText = "UPDATE Activitat SET NumPlaces=NumPlaces+(SELECT Places FROM ReservaActivitat WHERE idActivitat=@Activitat AND Client=@Client) WHERE idActivitat=@Activitat"
+            ' row that the DELETE removes: the client's booking on this activity alone.
+            cmd2.CommandText = "UPDATE Activitat SET NumPlaces=NumPlaces+(SELECT Places FROM ReservaActivitat WHERE Activitat=@Activitat AND Client=@Client) WHERE idActivitat=@Activitat"
             cmd2.Connection = con
             cmd2.Transaction = tran
 

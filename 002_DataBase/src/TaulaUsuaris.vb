@@ -100,7 +100,7 @@ Public Class TaulaUsuaris
 
     End Function
 
-    Public Function deleteUsuari(ByVal idUsuari As Integer) As Boolean
+    Public Function deleteUsuari(ByVal idUsuari As String) As Boolean
         Try
             'Creem i inicialitzem els objectes necessaris per la consulta
             Dim cn As DbConnection = getDbConnection()
