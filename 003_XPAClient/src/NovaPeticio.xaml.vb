@@ -27,7 +27,7 @@ Partial Public Class NovaPeticio
         End If
 
         ' The date comes only from the constructor, so the box stays read-only.
-        _tbData.Text = data.ToString("d")
+        tbData.Text = data.ToString("d")
         tbData.IsEnabled = False
     End Sub
 
