@@ -42,7 +42,8 @@ case "${1:-}" in
     for _ in $(seq 60); do (exec 3<>/dev/tcp/127.0.0.1/8731) 2>/dev/null && break; sleep 1; done
     tests="$root/tests/bin/Debug/net48"
     status=0
-    mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" "$tests/XPATests.dll" -xml "$tests/results.xml" || status=$?
+    packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+    mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" "$tests/XPATests.dll" -xml "$tests/results.xml" || status=$?
     grep -o '<assembly [^>]*' "$tests/results.xml" | sed -E 's/.* passed="([0-9]+)" failed="([0-9]+)".*/\1 passed, \2 failed/'
     exit $status ;;
   *) sed -n '2,5p' "$0"; exit 2 ;;
