@@ -72,7 +72,7 @@ Public MustInherit Class Taula
             con.Dispose()
             Return r
         Catch ex As Exception
-            escriuLog("Excepció: " & ex.Message & Environment.NewLine & ex.StackTrace)
+            escriuLogException(ex)
             Return False
         End Try
     End Function
