@@ -8,8 +8,8 @@ Public Class Consultes
 
     ''' <summary>
     ''' Returns a table with one row and one column holding the number of Empleat rows for idUsuari,
-    ''' not a Boolean, so callers test that count for greater than zero. Any exception yields
-    ''' Nothing with no log entry.
+    ''' not a Boolean, so callers test that count for greater than zero. Any exception is logged
+    ''' and yields Nothing.
     ''' </summary>
     Public Function EsEmpleat(ByVal idUsuari As String) As DataTable
         Try
@@ -37,12 +37,13 @@ Public Class Consultes
             fDbConnection.Dispose()
             Return fDataTable
         Catch ex As Exception
+            escriuLogException(ex)
         End Try
         Return Nothing
     End Function
     ''' <summary>
-    ''' All rows of ConsultesAgenda ordered by date, then surnames, then name. Any exception yields
-    ''' Nothing without logging.
+    ''' All rows of ConsultesAgenda ordered by date, then surnames, then name. Any exception is
+    ''' logged and yields Nothing.
     ''' </summary>
     Public Function getTotsAgenda() As DataTable
         Try
@@ -61,6 +62,7 @@ Public Class Consultes
             fDbConnection.Dispose()
             Return fDataTable
         Catch ex As Exception
+            escriuLogException(ex)
         End Try
         Return Nothing
     End Function
@@ -90,6 +92,7 @@ Public Class Consultes
             fDbConnection.Dispose()
             Return fDataTable
         Catch ex As Exception
+            escriuLogException(ex)
         End Try
         Return Nothing
     End Function
@@ -175,7 +178,7 @@ Public Class Consultes
             fDbConnection.Dispose()
             Return fDataTable
         Catch ex As Exception
-            ' Failures return Nothing without logging, unlike the Cerca lookups below.
+            escriuLogException(ex)
             Return Nothing
         End Try
     End Function

@@ -19,7 +19,8 @@ Public MustInherit Class Taula
         connectionString = ConfigurationManager.AppSettings("DATABASE_CONNECTION_STRING")
     End Sub
     ''' <summary>
-    ''' Returns an unopened connection that the caller must dispose.
+    ''' Returns an unopened connection that the caller must dispose, after a failure too: closing it
+    ''' rolls back the transaction that the failure left pending.
     ''' </summary>
     Protected Function getDbConnection() As System.Data.Common.DbConnection
         Dim DbConnection As System.Data.Common.DbConnection = provider.CreateConnection()
@@ -55,8 +56,9 @@ Public MustInherit Class Taula
     ''' at least one row; an exception is logged and gives False.
     ''' </summary>
     Protected Function executa(ByVal sql As String, ByVal ParamArray parametres() As System.Data.Common.DbParameter) As Boolean
+        Dim con As System.Data.Common.DbConnection = Nothing
         Try
-            Dim con As System.Data.Common.DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As System.Data.Common.DbTransaction = con.BeginTransaction()
             Dim cmd As System.Data.Common.DbCommand = getDbCommand()
@@ -73,6 +75,7 @@ Public MustInherit Class Taula
             Return r
         Catch ex As Exception
             escriuLogException(ex)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function

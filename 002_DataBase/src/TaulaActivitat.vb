@@ -26,7 +26,7 @@ Public Class TaulaActivitat
                         parametre("idActivitat", idActivitat, DbType.Int32))
     End Function
 
-    ' Fills a DataTable named after the table; Nothing on error, with no log entry, as in TaulaRecurs.
+    ' Fills a DataTable named after the table; an error is logged and gives Nothing, as in TaulaRecurs.
     Private Function consulta(ByVal sql As String, ByVal ParamArray parametres() As DbParameter) As DataTable
         Try
             Dim con As DbConnection = getDbConnection()
@@ -44,6 +44,7 @@ Public Class TaulaActivitat
             con.Dispose()
             Return res
         Catch ex As Exception
+            LogManager.LogManager.escriuLogException(ex)
             Return Nothing
         End Try
     End Function

@@ -36,6 +36,7 @@ Public Class TaulaRecurs
             con.Dispose()
             Return res
         Catch ex As Exception
+            LogManager.LogManager.escriuLogException(ex)
             Return Nothing
         End Try
     End Function
@@ -44,8 +45,9 @@ Public Class TaulaRecurs
     Public Function addRecurs(ByVal Descripcio As String, ByVal NumPlaces As Integer) As Boolean
         ' Gives True only when the INSERT affects at least one row. Any exception is logged
         ' and gives False.
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As DbTransaction = con.BeginTransaction()
 
@@ -79,6 +81,7 @@ Public Class TaulaRecurs
             Return r
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " + ex.Message + Environment.NewLine + ex.StackTrace)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function
@@ -87,8 +90,9 @@ Public Class TaulaRecurs
     Public Function deleteRecurs(ByVal idRecurs As Integer) As Boolean
         ' Touches only the Recurs row. Its bookings in ReservaRecurs are removed separately by
         ' TaulaReservaRecurs.deleteReservesRecurs.
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As DbTransaction = con.BeginTransaction()
 
@@ -115,6 +119,7 @@ Public Class TaulaRecurs
             Return r
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " + ex.Message + Environment.NewLine + ex.StackTrace)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function
@@ -123,8 +128,9 @@ Public Class TaulaRecurs
     Public Function updateRecurs(ByVal idRecurs As Integer, ByVal Descripcio As String, ByVal NumPlaces As Integer) As Boolean
         ' Overwrites both Descripcio and NumPlaces together, so callers must pass the current
         ' value of any field they mean to keep. Gives False when the id matches no row.
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As DbTransaction = con.BeginTransaction()
 
@@ -163,14 +169,14 @@ Public Class TaulaRecurs
             Return r
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " + ex.Message + Environment.NewLine + ex.StackTrace)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function
 
     ' retorna un recurs en funció de la seva id
     Public Function getRecurs(ByVal idRecurs As Integer) As DataTable
-        ' Gives an empty DataTable when the id is unknown, and Nothing on error, with no log
-        ' entry.
+        ' Gives an empty DataTable when the id is unknown; an error is logged and gives Nothing.
         Try
             Dim taula As New DataTable(getNomTaula())
             Dim con As DbConnection = getDbConnection()
@@ -193,6 +199,7 @@ Public Class TaulaRecurs
             con.Dispose()
             Return res
         Catch ex As Exception
+            LogManager.LogManager.escriuLogException(ex)
             Return Nothing
         End Try
     End Function

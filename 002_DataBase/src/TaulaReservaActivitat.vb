@@ -31,6 +31,7 @@ Public Class TaulaReservaActivitat
             con.Dispose()
             Return res
         Catch ex As Exception
+            LogManager.LogManager.escriuLogException(ex)
             Return Nothing
         End Try
     End Function
@@ -39,8 +40,9 @@ Public Class TaulaReservaActivitat
     Public Function addReservaActivitat(ByVal Activitat As Integer, ByVal Client As String, ByVal Places As Integer) As Boolean
         ' Only inserts the booking row and does not take the seats from Activitat.NumPlaces.
         ' Client is capped at 10 characters by the parameter Size.
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As DbTransaction = con.BeginTransaction()
 
@@ -78,6 +80,7 @@ Public Class TaulaReservaActivitat
             Return r
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " + ex.Message + Environment.NewLine + ex.StackTrace)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function
@@ -87,8 +90,9 @@ Public Class TaulaReservaActivitat
         ' Declared outside the Try so that the Catch can roll back both the seat return and
         ' the delete together.
         Dim tran As DbTransaction = Nothing
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             tran = con.BeginTransaction()
 
@@ -155,6 +159,7 @@ Public Class TaulaReservaActivitat
                 Catch ex2 As Exception
                 End Try
             End If
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function
@@ -163,8 +168,9 @@ Public Class TaulaReservaActivitat
     Public Function deleteResActRelacionades(ByVal Activitat As Integer) As Boolean
         ' Deletes every booking of the activity without returning any seats to
         ' Activitat.NumPlaces. Gives False when the activity had no bookings.
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As DbTransaction = con.BeginTransaction()
 
@@ -189,6 +195,7 @@ Public Class TaulaReservaActivitat
             Return r
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " + ex.Message + Environment.NewLine + ex.StackTrace)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function
@@ -199,8 +206,9 @@ Public Class TaulaReservaActivitat
         ' bookings, all in one transaction. For example, bookings of 2 places on activity 3
         ' and 1 place on activity 5 add 2 and 1 to those activities' NumPlaces before both
         ' rows go. A client with no bookings gives False, and nothing changes.
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As DbTransaction = con.BeginTransaction()
 
@@ -280,6 +288,7 @@ Public Class TaulaReservaActivitat
             Return r
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " + ex.Message + Environment.NewLine + ex.StackTrace)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function

@@ -30,6 +30,7 @@ Public Class TaulaReservaRecurs
             con.Dispose()
             Return res
         Catch ex As Exception
+            LogManager.LogManager.escriuLogException(ex)
             Return Nothing
         End Try
     End Function
@@ -80,6 +81,7 @@ Public Class TaulaReservaRecurs
             con.Dispose()
             Return res
         Catch ex As Exception
+            LogManager.LogManager.escriuLogException(ex)
             Return Nothing
         End Try
     End Function
@@ -88,8 +90,9 @@ Public Class TaulaReservaRecurs
     Public Function addReservaRecurs(ByVal Recurs As Integer, ByVal Client As String, ByVal Data As Date, ByVal Hora As TimeSpan) As Boolean
         ' Nothing here checks whether the slot is already taken; recursDisponible gives that
         ' count. Gives True when the row is inserted. Errors are logged and give False.
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As DbTransaction = con.BeginTransaction()
 
@@ -135,6 +138,7 @@ Public Class TaulaReservaRecurs
             Return r
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " + ex.Message + Environment.NewLine + ex.StackTrace)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function
@@ -145,8 +149,9 @@ Public Class TaulaReservaRecurs
         ' Matches on text, to the minute, in the same way as recursDisponible. A booking
         ' stored at 09:30:45 is matched by an Hora of 09:30. Every matching row is deleted,
         ' and the method gives True if there was at least one.
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As DbTransaction = con.BeginTransaction()
 
@@ -192,6 +197,7 @@ Public Class TaulaReservaRecurs
             Return r
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " + ex.Message + Environment.NewLine + ex.StackTrace)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function
@@ -199,8 +205,9 @@ Public Class TaulaReservaRecurs
     ' elimina totes les reserves d'un determinat client
     Public Function deleteResRecursosClient(ByVal Client As String) As Boolean
         ' Deletes all of the client's resource bookings. Gives False when the client had none.
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As DbTransaction = con.BeginTransaction()
 
@@ -226,6 +233,7 @@ Public Class TaulaReservaRecurs
             Return r
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " + ex.Message + Environment.NewLine + ex.StackTrace)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function
@@ -234,8 +242,9 @@ Public Class TaulaReservaRecurs
     Public Function deleteReservesRecurs(ByVal Recurs As Integer) As Boolean
         ' Deletes every booking of the resource. TaulaRecurs.deleteRecurs leaves these rows
         ' alone, so this call handles them. Gives False when there were none.
+        Dim con As DbConnection = Nothing
         Try
-            Dim con As DbConnection = getDbConnection()
+            con = getDbConnection()
             con.Open()
             Dim tran As DbTransaction = con.BeginTransaction()
 
@@ -260,6 +269,7 @@ Public Class TaulaReservaRecurs
             Return r
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " + ex.Message + Environment.NewLine + ex.StackTrace)
+            If con IsNot Nothing Then con.Dispose()
             Return False
         End Try
     End Function

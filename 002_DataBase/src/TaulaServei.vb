@@ -29,15 +29,17 @@ Public Class TaulaServei
             cmd.Dispose()
             cn.Dispose()
         Catch ex As Exception
+            LogManager.LogManager.escriuLogException(ex)
             dt = Nothing
         End Try
         Return dt
     End Function
 
     Public Function addServei(ByVal Descripcio As String) As Boolean
+        Dim cn As DbConnection = Nothing
         Try
             'Creem i inicialitzem els objectes necessaris per la consulta
-            Dim cn As DbConnection = getDbConnection()
+            cn = getDbConnection()
             cn.Open()
             Dim tr As DbTransaction = cn.BeginTransaction()
             Dim cmd As DbCommand = getDbCommand()
@@ -67,15 +69,17 @@ Public Class TaulaServei
             cn.Dispose()
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " & ex.Message & System.Environment.NewLine & ex.StackTrace)
+            If cn IsNot Nothing Then cn.Dispose()
             addServei = False
         End Try
 
     End Function
 
     Public Function deleteServei(ByVal idServei As Integer) As Boolean
+        Dim cn As DbConnection = Nothing
         Try
             'Creem i inicialitzem els objectes necessaris per la consulta
-            Dim cn As DbConnection = getDbConnection()
+            cn = getDbConnection()
             cn.Open()
             Dim tr As DbTransaction = cn.BeginTransaction()
             Dim cmd As DbCommand = getDbCommand()
@@ -104,14 +108,16 @@ Public Class TaulaServei
             cn.Dispose()
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " & ex.Message & System.Environment.NewLine & ex.StackTrace)
+            If cn IsNot Nothing Then cn.Dispose()
             deleteServei = False
         End Try
     End Function
 
     Public Function updateServei(ByVal idServei As Integer, ByVal Descripcio As String) As Boolean
+        Dim cn As DbConnection = Nothing
         Try
             'Creem i inicialitzem els objectes necessaris per la consulta
-            Dim cn As DbConnection = getDbConnection()
+            cn = getDbConnection()
             cn.Open()
             Dim tr As DbTransaction = cn.BeginTransaction()
             Dim cmd As DbCommand = getDbCommand()
@@ -147,6 +153,7 @@ Public Class TaulaServei
             cn.Dispose()
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " & ex.Message & System.Environment.NewLine & ex.StackTrace)
+            If cn IsNot Nothing Then cn.Dispose()
             updateServei = False
         End Try
     End Function

@@ -29,15 +29,17 @@ Public Class TaulaUsuaris
             cmd.Dispose()
             cn.Dispose()
         Catch ex As Exception
+            LogManager.LogManager.escriuLogException(ex)
             dt = Nothing
         End Try
         Return dt
     End Function
 
     Public Function addUsuari(ByVal idUsuari As String, ByVal Nom As String, ByVal Cognom1 As String, ByVal Cognom2 As String, ByVal Password As String) As Boolean
+        Dim cn As DbConnection = Nothing
         Try
             'Creem i inicialitzem els objectes necessaris per la consulta
-            Dim cn As DbConnection = getDbConnection()
+            cn = getDbConnection()
             cn.Open()
             Dim tr As DbTransaction = cn.BeginTransaction()
             Dim cmd As DbCommand = getDbCommand()
@@ -95,15 +97,17 @@ Public Class TaulaUsuaris
             cn.Dispose()
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " & ex.Message & System.Environment.NewLine & ex.StackTrace)
+            If cn IsNot Nothing Then cn.Dispose()
             addUsuari = False
         End Try
 
     End Function
 
     Public Function deleteUsuari(ByVal idUsuari As String) As Boolean
+        Dim cn As DbConnection = Nothing
         Try
             'Creem i inicialitzem els objectes necessaris per la consulta
-            Dim cn As DbConnection = getDbConnection()
+            cn = getDbConnection()
             cn.Open()
             Dim tr As DbTransaction = cn.BeginTransaction()
             Dim cmd As DbCommand = getDbCommand()
@@ -133,15 +137,17 @@ Public Class TaulaUsuaris
             cn.Dispose()
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " & ex.Message & System.Environment.NewLine & ex.StackTrace)
+            If cn IsNot Nothing Then cn.Dispose()
             deleteUsuari = False
         End Try
     End Function
 
     Public Function updateUsuari(ByVal idUsuari As String, ByVal Nom As String, ByVal Cognom1 As String, _
                         ByVal Cognom2 As String, ByVal Password As String) As Boolean
+        Dim cn As DbConnection = Nothing
         Try
             'Creem i inicialitzem els objectes necessaris per la consulta
-            Dim cn As DbConnection = getDbConnection()
+            cn = getDbConnection()
             cn.Open()
             Dim tr As DbTransaction = cn.BeginTransaction()
             Dim cmd As DbCommand = getDbCommand()
@@ -202,6 +208,7 @@ Public Class TaulaUsuaris
             cn.Dispose()
         Catch ex As Exception
             LogManager.LogManager.escriuLog("Excepció: " & ex.Message & System.Environment.NewLine & ex.StackTrace)
+            If cn IsNot Nothing Then cn.Dispose()
             updateUsuari = False
         End Try
     End Function
