@@ -106,10 +106,14 @@ Public Class ProvesServidor
             Dim id = NovaActivitat(s, "A3 Golf", 5)
             NouClient(s, "A3CLIENT")
             s.addReservaActivitat(id, "A3CLIENT", 2)
-            s.updateActPlaces(id, 3)
+            s.addReservaActivitat(id, "A3CLIENT", 1)   ' the same guest books once more
+            s.updateActPlaces(id, 2)
             Assert.True(s.deleteReservaActivitat(id, "A3CLIENT"))
             Assert.Equal(5, Places(s, id))
             Assert.Empty(Tipus(s.getAgendaClient("A3CLIENT")))
+            ' Cancelling a booking that is no longer there gives no places back.
+            Assert.False(s.deleteReservaActivitat(id, "A3CLIENT"))
+            Assert.Equal(5, Places(s, id))
         End Using
     End Sub
 

@@ -99,8 +99,9 @@ Public Class TaulaReservaActivitat
             Dim cmd As DbCommand = getDbCommand()
             Dim cmd2 As DbCommand = getDbCommand()
             ' Runs before the DELETE because the subquery reads Places from the very booking
-            ' row that the DELETE removes: the client's booking on this activity alone.
-            cmd2.CommandText = "UPDATE Activitat SET NumPlaces=NumPlaces+(SELECT Places FROM ReservaActivitat WHERE Activitat=@Activitat AND Client=@Client) WHERE idActivitat=@Activitat"
+            ' rows that the DELETE removes: the client's bookings on this activity alone, added
+            ' up, and 0 when there are none.
+            cmd2.CommandText = "UPDATE Activitat SET NumPlaces=NumPlaces+(SELECT COALESCE(SUM(Places), 0) FROM ReservaActivitat WHERE Activitat=@Activitat AND Client=@Client) WHERE idActivitat=@Activitat"
             cmd2.Connection = con
             cmd2.Transaction = tran
 
