@@ -54,10 +54,9 @@ Public Class TaulaReservaRecurs
 
             Dim pData As DbParameter = getDbParameter()
             pData.ParameterName = "Data"
-            ' Must match style 3, with two digits each for day, month and year. The "/" in a
-            ' .NET format is the current culture's date separator, so matching needs a culture
-            ' whose separator is "/".
-            pData.Value = Format(Data, "dd/MM/yy")
+            ' Must match style 3, with two digits each for day, month and year. The "/" is
+            ' quoted, as a bare "/" in a .NET format is the current culture's date separator.
+            pData.Value = Format(Data, "dd'/'MM'/'yy")
             pData.DbType = DbType.String
             pData.Size = 10
             cmd.Parameters.Add(pData)
@@ -175,7 +174,7 @@ Public Class TaulaReservaRecurs
 
             Dim pData As DbParameter = getDbParameter()
             pData.ParameterName = "Data"
-            pData.Value = Format(Data, "dd/MM/yy")
+            pData.Value = Format(Data, "dd'/'MM'/'yy")
             pData.DbType = DbType.String
             pData.Size = 10
             cmd.Parameters.Add(pData)
