@@ -286,6 +286,11 @@ Public Class ProvesServidor
             ' An id already taken is refused, and the refusal leaves the user free to edit.
             Assert.False(s.addUsuari("U1EMPL", "Altre", "Nom", "", "clau"))
             Assert.True(s.updateUsuari("U1EMPL", "Pere", "Vila", "Roca", "clau"))
+            ' The password is kept only in a form that it can be checked against.
+            Dim desat = s.CercaUsuari("U1EMPL").Rows(0)("Password").ToString()
+            Assert.NotEqual("clau", desat)
+            Assert.True(DataBase.TaulaUsuaris.passwordCorrecte("clau", desat))
+            Assert.False(DataBase.TaulaUsuaris.passwordCorrecte("clau2", desat))
         End Using
     End Sub
 
@@ -302,7 +307,8 @@ Public Class ProvesServidor
             Assert.True(s.updateUsuari("U2CLIENT", "Anna Maria", "Puig", "Serra", "nova"))
             Assert.True(s.updateClient("U2CLIENT", 202))
             Dim fila = s.CercaClient("U2CLIENT").Rows(0)
-            Assert.Equal({"Anna Maria", "Serra", "nova", "202"}, {fila("Nom"), fila("Cognom2"), fila("Password"), fila("NumHabitacio").ToString()})
+            Assert.Equal({"Anna Maria", "Serra", "202"}, {fila("Nom"), fila("Cognom2"), fila("NumHabitacio").ToString()})
+            Assert.True(DataBase.TaulaUsuaris.passwordCorrecte("nova", fila("Password").ToString()))
         End Using
     End Sub
 

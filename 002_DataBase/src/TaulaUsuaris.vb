@@ -57,9 +57,9 @@ Public Class TaulaUsuaris
 
             param = getDbParameter()
             param.ParameterName = "Password"
-            param.Value = Password
+            param.Value = resumPassword(Password)
             param.DbType = DbType.String
-            param.Size = 8
+            param.Size = 69
             cmd.Parameters.Add(param)
 
             param = getDbParameter()
@@ -174,9 +174,9 @@ Public Class TaulaUsuaris
 
             param = getDbParameter()
             param.ParameterName = "Password"
-            param.Value = Password
+            param.Value = resumPassword(Password)
             param.DbType = DbType.String
-            param.Size = 8
+            param.Size = 69
             cmd.Parameters.Add(param)
 
             param = getDbParameter()
@@ -211,6 +211,30 @@ Public Class TaulaUsuaris
             If cn IsNot Nothing Then cn.Dispose()
             updateUsuari = False
         End Try
+    End Function
+
+    ''' <summary>
+    ''' The form in which a password is kept: a salt and the PBKDF2 key that the password gives with
+    ''' it, both in Base64, joined by ":". Without a salt, a new random one is drawn.
+    ''' </summary>
+    Public Shared Function resumPassword(ByVal Password As String, Optional ByVal sal() As Byte = Nothing) As String
+        Dim clau As System.Security.Cryptography.Rfc2898DeriveBytes
+        If sal Is Nothing Then
+            clau = New System.Security.Cryptography.Rfc2898DeriveBytes(Password, 16, 10000, System.Security.Cryptography.HashAlgorithmName.SHA256)
+        Else
+            clau = New System.Security.Cryptography.Rfc2898DeriveBytes(Password, sal, 10000, System.Security.Cryptography.HashAlgorithmName.SHA256)
+        End If
+        Using clau
+            Return Convert.ToBase64String(clau.Salt) & ":" & Convert.ToBase64String(clau.GetBytes(32))
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' True when Password gives the kept form desat again, with desat's own salt.
+    ''' </summary>
+    Public Shared Function passwordCorrecte(ByVal Password As String, ByVal desat As String) As Boolean
+        Dim parts() As String = Split(desat, ":")
+        Return parts.Length = 2 AndAlso resumPassword(Password, Convert.FromBase64String(parts(0))) = desat
     End Function
 
     Protected Overrides Function getNomTaula() As String

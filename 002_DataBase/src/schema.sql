@@ -1,5 +1,5 @@
 -- XPA's tables and views for MariaDB, spelled as the data layer's SQL spells them.
-CREATE TABLE Usuaris (idUsuari varchar(10) PRIMARY KEY, Password varchar(8), Nom varchar(45), Cognom1 varchar(45), Cognom2 varchar(45));
+CREATE TABLE Usuaris (idUsuari varchar(10) PRIMARY KEY, Password varchar(69), Nom varchar(45), Cognom1 varchar(45), Cognom2 varchar(45));
 CREATE TABLE Empleat (idUsuari varchar(10) PRIMARY KEY);
 CREATE TABLE Client (idUsuari varchar(10) PRIMARY KEY, NumHabitacio int, Data date);
 CREATE TABLE Servei (idServei int AUTO_INCREMENT PRIMARY KEY, Descripcio varchar(150));
@@ -24,6 +24,7 @@ CREATE VIEW vClients AS
   SELECT U.idUsuari, U.Nom, U.Cognom1, U.Cognom2, C.NumHabitacio, C.Data
     FROM Client C JOIN Usuaris U ON U.idUsuari = C.idUsuari;
 
--- The first employee, to log in to the staff screens with; change the password once in.
-INSERT INTO Usuaris (idUsuari, Password, Nom, Cognom1, Cognom2) VALUES ('admin', 'admin', 'Administrador', '', '');
+-- The first employee, to log in to the staff screens with; change the password once in. The password,
+-- admin, is kept as TaulaUsuaris.resumPassword keeps every password: a salt and its PBKDF2 key.
+INSERT INTO Usuaris (idUsuari, Password, Nom, Cognom1, Cognom2) VALUES ('admin', 'qZr36QPsIaNUhHLezHm/jg==:mzsdJrnJw4iNAsWeKroh/tRSokHU7FhkJs0V33kgVso=', 'Administrador', '', '');
 INSERT INTO Empleat (idUsuari) VALUES ('admin');

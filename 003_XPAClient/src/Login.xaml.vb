@@ -13,7 +13,8 @@ Class Login
         Dim client As New XPAServerProxy.XPAServerClient
         client.Open()
         Dim usuari As DataTable = client.CercaUsuari(idUsuari)
-        If usuari.Rows.Count = 0 OrElse usuari.Rows(0)("Password").ToString <> PB_Password.Password Then
+        ' The server keeps each password only as the salted key that DataBase.TaulaUsuaris makes of it.
+        If usuari.Rows.Count = 0 OrElse Not DataBase.TaulaUsuaris.passwordCorrecte(PB_Password.Password, usuari.Rows(0)("Password").ToString) Then
             client.Close()
             MsgBox("Usuari o contrasenya incorrectes", MsgBoxStyle.Exclamation)
             Return
