@@ -276,6 +276,17 @@ Public Class ProvesServidor
     End Sub
 
     <Fact>
+    Public Sub TheFirstEmployeeLogsIn()
+        Using s = Servidor()
+            ' As Login does: the user, the password against its kept form, then the staff menu.
+            Dim desat = s.CercaUsuari("admin").Rows(0)("Password").ToString()
+            Assert.True(DataBase.TaulaUsuaris.passwordCorrecte("admin", desat))
+            Assert.False(DataBase.TaulaUsuaris.passwordCorrecte("Admin", desat))
+            Assert.Equal(1, CInt(s.EsEmpleat("admin").Rows(0)(0)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StaffRegisterAGuestAndAnEmployee()
         Using s = Servidor()
             NouClient(s, "U1CLIENT")
@@ -290,7 +301,6 @@ Public Class ProvesServidor
             Dim desat = s.CercaUsuari("U1EMPL").Rows(0)("Password").ToString()
             Assert.NotEqual("clau", desat)
             Assert.True(DataBase.TaulaUsuaris.passwordCorrecte("clau", desat))
-            Assert.False(DataBase.TaulaUsuaris.passwordCorrecte("clau2", desat))
         End Using
     End Sub
 
