@@ -8,9 +8,9 @@ Imports System.Windows.Controls
 Public Class Empleat_AltaUsuari
     Public Alta As Boolean
     Private Sub Empleat_AltaUsuari_Loaded(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
-        ' Keeps the first 10 characters of the current date and time text. Registering a client
-        ' parses this label back as its date.
-        LData.Content = Mid(DateTime.Parse(Now), 1, 10)
+        ' Today's date in the culture's short form. Registering a client parses this label back
+        ' as its date.
+        LData.Content = Now.ToString("d")
     End Sub
 
     Private Sub BCancel_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles BCancel.Click
@@ -18,6 +18,11 @@ Public Class Empleat_AltaUsuari
     End Sub
 
     Private Sub BActual_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles BActual.Click
+        ' A client's room is sent as a number.
+        If Not CheckBox1.IsChecked AndAlso Not IsNumeric(TBHab.Text) Then
+            MsgBox("El número d'habitació ha de ser un número", MsgBoxStyle.Exclamation)
+            Return
+        End If
 
         If Alta Then
             Dim client2 As New XPAClient.XPAServerProxy.XPAServerClient
