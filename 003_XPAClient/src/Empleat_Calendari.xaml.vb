@@ -15,29 +15,30 @@ Partial Public Class Empleat_Calendari
         selectedDay = Calendari.MonthAppointments.Find(Function(apt) apt.AppointmentID = Appointment_Id).StartTime
         App = Calendari.MonthAppointments.Find(Function(apt) apt.AppointmentID = Appointment_Id).Subject
 
-        ' Skips the "HH:mm - " prefix; the split gives Codi, Tipus, Descripcio, idUsuari, assuming
-        ' Descripcio holds no colon.
+        ' Skips the "HH:mm - " prefix; the split gives Codi, Tipus, Descripcio, idUsuari. A colon in
+        ' Descripcio splits it further, so idUsuari is taken as the last part.
         AppProp = Split(Trim(Mid(App, 8)), ":")
+        Dim idUsuari As String = Trim(AppProp(UBound(AppProp)).ToString)
 
         Select Case Trim(AppProp(1))
             Case "Peticio"
                 Dim client As New XPAServerProxy.XPAServerClient
                 client.Open()
                 ' The hour comes back from the subject prefix, e.g. "09:30".
-                resultDel = client.deletePeticio(AppProp(0).ToString, Trim(AppProp(3).ToString), selectedDay, TimeSpan.Parse(Mid(App, 1, 5)))
+                resultDel = client.deletePeticio(AppProp(0).ToString, idUsuari, selectedDay, TimeSpan.Parse(Mid(App, 1, 5)))
                 client.Close()
 
             Case "Recurs"
                 Dim client As New XPAServerProxy.XPAServerClient
                 client.Open()
-                resultDel = client.deleteReservaRecurs(AppProp(0).ToString, Trim(AppProp(3).ToString), selectedDay, TimeSpan.Parse(Mid(App, 1, 5)))
+                resultDel = client.deleteReservaRecurs(AppProp(0).ToString, idUsuari, selectedDay, TimeSpan.Parse(Mid(App, 1, 5)))
                 client.Close()
 
             Case "Activitat"
                 Dim client As New XPAServerProxy.XPAServerClient
                 client.Open()
                 ' Activities are deleted by code and user only, with no date or hour.
-                resultDel = client.deleteReservaActivitat(AppProp(0).ToString, Trim(AppProp(3).ToString))
+                resultDel = client.deleteReservaActivitat(AppProp(0).ToString, idUsuari)
                 client.Close()
         End Select
 
