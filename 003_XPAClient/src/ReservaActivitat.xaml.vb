@@ -40,23 +40,27 @@ Partial Public Class ReservaActivitat
     Private Sub BResAct_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles BResAct.Click
         'insertem la reserva en la base de dades
         Dim resultat As Boolean
-        Dim places As Integer = CInt(TB_Places.Text)
-        ' Free places after this booking, from the shown count. For example, 5 free and 2
-        ' requested give 3, which is stored with updateActPlaces.
-        Dim disp As Integer = CInt(LPlacDisp.Content) - places
+        Dim places As Integer
+        Dim numero As Boolean = Integer.TryParse(TB_Places.Text, places)
+        Dim proxy As New XPAServerProxy.XPAServerClient
+        proxy.Open()
+        ' Free places after this booking, from the count the server holds now, so that bookings
+        ' made since this window opened count too. For example, 5 free and 2 requested give 3,
+        ' which is stored with updateActPlaces.
+        Dim disp As Integer = CInt(proxy.getActivitat(Activitat).Rows(0)("NumPlaces")) - places
 
-        If places < 0 Then
+        If Not numero Then
+            MsgBox("El nombre de places ha de ser un número", MsgBoxStyle.Exclamation)
+        ElseIf places < 0 Then
             MsgBox("El nombre de places no pot ser negatiu", MsgBoxStyle.Exclamation)
         ElseIf disp < 0 Then
             MsgBox("Ha superat el nombre de places disponibles", MsgBoxStyle.Exclamation)
         Else
-            Dim proxy As New XPAServerProxy.XPAServerClient
-            proxy.Open()
-            ' The booking is added before the place count is lowered.
+            ' The place count is lowered only once the booking has been added.
             resultat = proxy.addReservaActivitat(Activitat, dni, places)
-            resultat = proxy.updateActPlaces(Activitat, disp)
-            proxy.Close()
+            If resultat Then resultat = proxy.updateActPlaces(Activitat, disp)
         End If
+        proxy.Close()
         ' The window closes after a warning as well as after booking.
         Me.Close()
     End Sub
