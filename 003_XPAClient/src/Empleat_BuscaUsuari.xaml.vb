@@ -71,26 +71,26 @@ Public Class Empleat_BuscaUsuari
                 Dim resposta As Boolean
                 client2.Open()
 
-                resposta = resposta = client2.deleteEmpleat(Trim(TB_dni.Text))
-                resposta = client2.deleteUsuari(Trim(TB_dni.Text))
+                ' The user record goes only once the employee record has gone.
+                resposta = client2.deleteEmpleat(Trim(TB_dni.Text)) AndAlso client2.deleteUsuari(Trim(TB_dni.Text))
 
                 client2.Close()
-                MsgBox("S'ha eliminat l'usuari del sistema")
+                MsgBox(If(resposta, "S'ha eliminat l'usuari del sistema", "No s'ha pogut eliminar l'usuari"))
             Else
                 Dim client2 As New XPAClient.XPAServerProxy.XPAServerClient
                 Dim resposta As Boolean
                 client2.Open()
 
                 ' Bookings, requests and resource reservations are cleared first, then the client
-                ' record, and the user record last.
+                ' record, and the user record last, once the client record has gone. The first three
+                ' give False too when the client had none, so their results can't stop the rest.
                 resposta = client2.deleteReservesActClient(Trim(TB_dni.Text))
                 resposta = client2.deletePeticionsClient(Trim(TB_dni.Text))
                 resposta = client2.deleteResRecursosClient(Trim(TB_dni.Text))
-                resposta = client2.deleteClient(Trim(TB_dni.Text))
-                resposta = client2.deleteUsuari(Trim(TB_dni.Text))
+                resposta = client2.deleteClient(Trim(TB_dni.Text)) AndAlso client2.deleteUsuari(Trim(TB_dni.Text))
 
                 client2.Close()
-                MsgBox("S'ha eliminat l'usuari del sistema")
+                MsgBox(If(resposta, "S'ha eliminat l'usuari del sistema", "No s'ha pogut eliminar l'usuari"))
             End If
         Else
             MsgBox("L'usuari no existeix", MsgBoxStyle.Exclamation)
