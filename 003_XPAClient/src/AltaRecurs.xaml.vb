@@ -25,15 +25,20 @@ Class AltaRecurs
         Dim e2 As Boolean
         Dim serveis = New XPAServerProxy.XPAServerClient()
 
-        serveis.Open()
-
         If (TB_Places.Text = "") Then
             TB_Places.Text = 0
         End If
+        If Not IsNumeric(TB_Places.Text) Then
+            MsgBox("El nombre de places ha de ser un número", MsgBoxStyle.Exclamation)
+            Return
+        End If
+        serveis.Open()
         ' An empty places field was replaced by 0 above, so the service never gets an empty places
         ' value.
         e2 = serveis.addRecurs(Trim(Me.TBDesc.Text), TB_Places.Text)
-        Me.reload = False
+        ' Replacing ItemsSource below clears a selection, and this stops that change from looking up
+        ' an entry. With nothing selected no change comes, so the flag stays True.
+        If CB_Recurs.SelectedItem IsNot Nothing Then Me.reload = False
 
         Me.CB_Recurs.ItemsSource = New DataView(serveis.getTotsRecursosOrdenatsPerDescripcio())
         serveis.Close()
@@ -41,6 +46,10 @@ Class AltaRecurs
     End Sub
 
     Private Sub BBaixa_Click(sender As Object, e As RoutedEventArgs) Handles BBaixa.Click
+        If CB_Recurs.SelectedItem Is Nothing Then
+            MsgBox("Cal triar un recurs", MsgBoxStyle.Exclamation)
+            Return
+        End If
         Dim e2 As Boolean
         Dim serveis = New XPAServerProxy.XPAServerClient()
 
@@ -58,13 +67,21 @@ Class AltaRecurs
     End Sub
 
     Private Sub BMod_Click(sender As Object, e As RoutedEventArgs) Handles BMod.Click
+        If CB_Recurs.SelectedItem Is Nothing Then
+            MsgBox("Cal triar un recurs", MsgBoxStyle.Exclamation)
+            Return
+        End If
         Dim e2 As Boolean
         Dim serveis = New XPAServerProxy.XPAServerClient()
-        serveis.Open()
 
         If (TB_Places.Text = "") Then
             TB_Places.Text = 0
         End If
+        If Not IsNumeric(TB_Places.Text) Then
+            MsgBox("El nombre de places ha de ser un número", MsgBoxStyle.Exclamation)
+            Return
+        End If
+        serveis.Open()
 
         e2 = serveis.updateRecurs(CB_Recurs.SelectedItem(0).ToString, Me.TBDesc.Text, Me.TB_Places.Text)
         Me.reload = False

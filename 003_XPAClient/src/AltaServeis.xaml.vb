@@ -31,6 +31,10 @@ Class AltaServeis
     End Sub
 
     Private Sub BBaixa_Click(sender As Object, e As RoutedEventArgs) Handles BBaixa.Click
+        If CB_Peticio.SelectedItem Is Nothing Then
+            MsgBox("Cal triar un servei", MsgBoxStyle.Exclamation)
+            Return
+        End If
         Dim e2 As Boolean
         Dim serveis = New XPAServerProxy.XPAServerClient()
         serveis.Open()
@@ -48,6 +52,10 @@ Class AltaServeis
     End Sub
 
     Private Sub BMod_Click(sender As Object, e As RoutedEventArgs) Handles BMod.Click
+        If CB_Peticio.SelectedItem Is Nothing Then
+            MsgBox("Cal triar un servei", MsgBoxStyle.Exclamation)
+            Return
+        End If
         Dim e2 As Boolean
         Dim serveis = New XPAServerProxy.XPAServerClient()
         serveis.Open()

@@ -37,6 +37,10 @@ Partial Public Class NovaPeticio
 
     Private Sub BPeticio_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles BPeticio.Click
         'insertem la peticio en la base de dades
+        If CB_Peticio.SelectedItem Is Nothing Then
+            MsgBox("Cal triar un servei", MsgBoxStyle.Exclamation)
+            Return
+        End If
         Dim resultat As Boolean
         Dim proxy As New XPAServerProxy.XPAServerClient
         proxy.Open()

@@ -46,6 +46,10 @@ Public Class ReservaRecurs
     End Sub
 
     Private Sub BResRecurs_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles BResRecurs.Click
+        If CB_Recurs.SelectedItem Is Nothing Then
+            MsgBox("Cal triar un recurs", MsgBoxStyle.Exclamation)
+            Return
+        End If
         Dim dades As DataTable
         Dim quants As Integer
         Dim r As DataRow
