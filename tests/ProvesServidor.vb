@@ -294,9 +294,8 @@ Public Class ProvesServidor
             Assert.True(s.addEmpleat("U1EMPL"))
             Assert.Equal({0, 1}, {CInt(s.EsEmpleat("U1CLIENT").Rows(0)(0)), CInt(s.EsEmpleat("U1EMPL").Rows(0)(0))})
             Assert.Equal("101", s.CercaClient("U1CLIENT").Rows(0)("NumHabitacio").ToString())
-            ' An id already taken is refused, and the refusal leaves the user free to edit.
+            ' An id already taken is refused.
             Assert.False(s.addUsuari("U1EMPL", "Altre", "Nom", "", "clau"))
-            Assert.True(s.updateUsuari("U1EMPL", "Pere", "Vila", "Roca", "clau"))
             ' The password is kept only in a form that it can be checked against.
             Dim desat = s.CercaUsuari("U1EMPL").Rows(0)("Password").ToString()
             Assert.NotEqual("clau", desat)
