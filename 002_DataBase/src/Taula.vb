@@ -14,7 +14,7 @@ Public MustInherit Class Taula
     ''' <summary>
     ''' Rereads both settings after the configuration changes.
     ''' </summary>
-    Public Shared Sub a()
+    Public Shared Sub rellegeixConfiguracio()
         provider = System.Data.Common.DbProviderFactories.GetFactory(ConfigurationManager.AppSettings("DATABASE_DRIVER"))
         connectionString = ConfigurationManager.AppSettings("DATABASE_CONNECTION_STRING")
     End Sub
