@@ -114,7 +114,7 @@ Public Class Consultes
             ' Records whether a condition has already been written, so " AND " goes only between
             ' conditions. Example: nom "Jo%" and cognom2 "Pi" give "WHERE Nom like @Nom AND
             ' Cognom2 like @Cognom2".
-            Dim quan As Boolean = False
+            Dim hiHaCondicio As Boolean = False
             If nom <> "" Then
                 Dim pParameter0 As System.Data.Common.DbParameter
                 pParameter0 = Me.getDbParameter()
@@ -124,7 +124,7 @@ Public Class Consultes
                 ' The value is passed as given, so a partial match needs the caller to supply %
                 ' wildcards.
                 fDbCommand.CommandText &= "Nom like @Nom"
-                quan = True
+                hiHaCondicio = True
                 fDbCommand.Parameters.Add(pParameter0)
             End If
             If cognom1 <> "" Then
@@ -133,11 +133,11 @@ Public Class Consultes
                 pParameter.ParameterName = "Cognom1"
                 pParameter.Value = cognom1
                 pParameter.DbType = DbType.String
-                If quan Then
+                If hiHaCondicio Then
                     fDbCommand.CommandText &= " AND "
                 End If
                 fDbCommand.CommandText &= "Cognom1 like @Cognom1"
-                quan = True
+                hiHaCondicio = True
                 fDbCommand.Parameters.Add(pParameter)
             End If
             If cognom2 <> "" Then
@@ -146,11 +146,11 @@ Public Class Consultes
                 pParameter2.ParameterName = "Cognom2"
                 pParameter2.Value = cognom2
                 pParameter2.DbType = DbType.String
-                If quan Then
+                If hiHaCondicio Then
                     fDbCommand.CommandText &= " AND "
                 End If
                 fDbCommand.CommandText &= "Cognom2 like @Cognom2"
-                quan = True
+                hiHaCondicio = True
                 fDbCommand.Parameters.Add(pParameter2)
             End If
             If idclient <> "" Then
@@ -159,11 +159,11 @@ Public Class Consultes
                 pParameter3.ParameterName = "idUsuari"
                 pParameter3.Value = idclient
                 pParameter3.DbType = DbType.String
-                If quan Then
+                If hiHaCondicio Then
                     fDbCommand.CommandText &= " AND "
                 End If
                 fDbCommand.CommandText &= "idUsuari like @idUsuari"
-                quan = True
+                hiHaCondicio = True
                 fDbCommand.Parameters.Add(pParameter3)
             End If
             ' Appended after every optional condition, so the ordering applies with or without a
