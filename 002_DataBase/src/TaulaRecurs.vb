@@ -19,7 +19,6 @@ Public Class TaulaRecurs
     ' retorna tots els recursos ordenats per descripcio
     Public Function getTotsRecursosOrdenatsPerDescripcio() As DataTable
         Try
-            Dim taula As New DataTable(getNomTaula())
             Dim con As DbConnection = getDbConnection()
             Dim cmd As DbCommand = getDbCommand()
             cmd.CommandText = "SELECT * FROM " + getNomTaula() + " ORDER BY Descripcio"
@@ -178,7 +177,6 @@ Public Class TaulaRecurs
     Public Function getRecurs(ByVal idRecurs As Integer) As DataTable
         ' Gives an empty DataTable when the id is unknown; an error is logged and gives Nothing.
         Try
-            Dim taula As New DataTable(getNomTaula())
             Dim con As DbConnection = getDbConnection()
             Dim cmd As DbCommand = getDbCommand()
             cmd.CommandText = "SELECT * FROM " + getNomTaula() + " WHERE idRecurs=@idRecurs"

@@ -16,7 +16,6 @@ Public Class TaulaReservaActivitat
     ' retorna totes les reserves d'activitats ordenades per activitats
     Public Function getTotesReservesActivitats() As DataTable
         Try
-            Dim taula As New DataTable(getNomTaula())
             Dim con As DbConnection = getDbConnection()
             Dim cmd As DbCommand = getDbCommand()
             cmd.CommandText = "SELECT * FROM " + getNomTaula() + " ORDER BY Activitat"
@@ -270,7 +269,6 @@ Public Class TaulaReservaActivitat
                 cmd3.ExecuteNonQuery()
                 cmd3.Dispose()
             Next
-            cmd2.Dispose()
 
             Dim pClient As DbParameter = getDbParameter()
             pClient.ParameterName = "Client"

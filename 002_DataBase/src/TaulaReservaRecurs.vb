@@ -15,7 +15,6 @@ Public Class TaulaReservaRecurs
     ' retorna totes les reserves de recursos ordenades per Data i Hora
     Public Function getTotesReservesRecursPerDataHora() As DataTable
         Try
-            Dim taula As New DataTable(getNomTaula())
             Dim con As DbConnection = getDbConnection()
             Dim cmd As DbCommand = getDbCommand()
             cmd.CommandText = "SELECT * FROM " + getNomTaula() + " ORDER BY Data, Hora"
@@ -38,7 +37,6 @@ Public Class TaulaReservaRecurs
     ' retorna quantes reserves té un determinat recurs a una data i hora
     Public Function recursDisponible(ByVal Recurs As Integer, ByVal Data As Date, ByVal Hora As TimeSpan) As DataTable
         Try
-            Dim taula As New DataTable(getNomTaula())
             Dim con As DbConnection = getDbConnection()
             Dim cmd As DbCommand = getDbCommand()
             ' Date and time are compared as text, at minute precision. Style 3 renders Data as

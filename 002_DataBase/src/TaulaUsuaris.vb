@@ -17,7 +17,6 @@ Public Class TaulaUsuaris
             cmd.Connection = cn
 
             'Creem el Data adapter
-            dt = New DataTable(getNomTaula())
             Dim da As DbDataAdapter = getDbDataAdapter()
             da.SelectCommand = cmd
 
