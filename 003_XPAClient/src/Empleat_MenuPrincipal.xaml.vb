@@ -24,7 +24,7 @@ Class Empleat_MenuPrincipal
         gestAct.ShowDialog()
     End Sub
 
-    Private Sub M2_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles M2.Click
+    Private Sub BCalendari_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles BCalendari.Click
         Dim Cal As New Empleat_Calendari
         Cal.ShowDialog()
     End Sub
