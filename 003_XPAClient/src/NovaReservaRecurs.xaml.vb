@@ -25,7 +25,7 @@ Partial Public Class NovaReservaRecurs
         Me.Close()
     End Sub
 
-    Private Sub Window1_Loaded(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
+    Private Sub NovaReservaRecurs_Loaded(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
         Dim proxy As New XPAServerProxy.XPAServerClient
         proxy.Open()
         _cbRecursos.ItemsSource = New DataView(proxy.getActivitats())
