@@ -11,19 +11,18 @@ Class AltaRecurs
     End Sub
 
     Private Sub AltaRecurs_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
-        Dim serveis = New XPAServerProxy.XPAServerClient()
-        serveis.Open()
+        Dim proxy = New XPAServerProxy.XPAServerClient()
+        proxy.Open()
 
         If (TB_Places.Text = "") Then
             TB_Places.Text = 0
         End If
-        Me.CB_Recurs.ItemsSource = New DataView(serveis.getTotsRecursosOrdenatsPerDescripcio())
-        serveis.Close()
+        Me.CB_Recurs.ItemsSource = New DataView(proxy.getTotsRecursosOrdenatsPerDescripcio())
+        proxy.Close()
     End Sub
 
     Private Sub BAlta_Click(sender As Object, e As RoutedEventArgs) Handles BAlta.Click
-        Dim e2 As Boolean
-        Dim serveis = New XPAServerProxy.XPAServerClient()
+        Dim proxy = New XPAServerProxy.XPAServerClient()
 
         If (TB_Places.Text = "") Then
             TB_Places.Text = 0
@@ -32,16 +31,16 @@ Class AltaRecurs
             MsgBox("El nombre de places ha de ser un número", MsgBoxStyle.Exclamation)
             Return
         End If
-        serveis.Open()
+        proxy.Open()
         ' An empty places field was replaced by 0 above, so the service never gets an empty places
         ' value.
-        e2 = serveis.addRecurs(Trim(Me.TBDesc.Text), TB_Places.Text)
+        proxy.addRecurs(Trim(Me.TBDesc.Text), TB_Places.Text)
         ' Replacing ItemsSource below clears a selection, and this stops that change from looking up
         ' an entry. With nothing selected no change comes, so the flag stays True.
         If CB_Recurs.SelectedItem IsNot Nothing Then Me.reload = False
 
-        Me.CB_Recurs.ItemsSource = New DataView(serveis.getTotsRecursosOrdenatsPerDescripcio())
-        serveis.Close()
+        Me.CB_Recurs.ItemsSource = New DataView(proxy.getTotsRecursosOrdenatsPerDescripcio())
+        proxy.Close()
         Me.TBDesc.Text = ""
     End Sub
 
@@ -50,20 +49,19 @@ Class AltaRecurs
             MsgBox("Cal triar un recurs", MsgBoxStyle.Exclamation)
             Return
         End If
-        Dim e2 As Boolean
-        Dim serveis = New XPAServerProxy.XPAServerClient()
+        Dim proxy = New XPAServerProxy.XPAServerClient()
 
-        serveis.Open()
+        proxy.Open()
         ' Dependent bookings are deleted before the resource. Column 0 of the selected row
         ' identifies the entry to the service.
-        e2 = serveis.deleteReservesRecurs(CB_Recurs.SelectedItem(0).ToString)
-        e2 = serveis.deleteRecurs(CB_Recurs.SelectedItem(0).ToString)
+        proxy.deleteReservesRecurs(CB_Recurs.SelectedItem(0).ToString)
+        proxy.deleteRecurs(CB_Recurs.SelectedItem(0).ToString)
         ' Replacing ItemsSource below clears the selection. This stops that change from looking up
         ' the removed entry.
         Me.reload = False
         Me.TBDesc.Text = ""
-        Me.CB_Recurs.ItemsSource = New DataView(serveis.getTotsRecursosOrdenatsPerDescripcio())
-        serveis.Close()
+        Me.CB_Recurs.ItemsSource = New DataView(proxy.getTotsRecursosOrdenatsPerDescripcio())
+        proxy.Close()
     End Sub
 
     Private Sub BMod_Click(sender As Object, e As RoutedEventArgs) Handles BMod.Click
@@ -71,8 +69,7 @@ Class AltaRecurs
             MsgBox("Cal triar un recurs", MsgBoxStyle.Exclamation)
             Return
         End If
-        Dim e2 As Boolean
-        Dim serveis = New XPAServerProxy.XPAServerClient()
+        Dim proxy = New XPAServerProxy.XPAServerClient()
 
         If (TB_Places.Text = "") Then
             TB_Places.Text = 0
@@ -81,12 +78,12 @@ Class AltaRecurs
             MsgBox("El nombre de places ha de ser un número", MsgBoxStyle.Exclamation)
             Return
         End If
-        serveis.Open()
+        proxy.Open()
 
-        e2 = serveis.updateRecurs(CB_Recurs.SelectedItem(0).ToString, Me.TBDesc.Text, Me.TB_Places.Text)
+        proxy.updateRecurs(CB_Recurs.SelectedItem(0).ToString, Me.TBDesc.Text, Me.TB_Places.Text)
         Me.reload = False
-        Me.CB_Recurs.ItemsSource = New DataView(serveis.getTotsRecursosOrdenatsPerDescripcio())
-        serveis.Close()
+        Me.CB_Recurs.ItemsSource = New DataView(proxy.getTotsRecursosOrdenatsPerDescripcio())
+        proxy.Close()
         Me.TBDesc.Text = ""
     End Sub
 
@@ -96,12 +93,12 @@ Class AltaRecurs
         Me.TB_Places.Text = 0
         Me.TBDesc.Text = ""
         If (Me.reload) Then
-            Dim comanda = New XPAServerProxy.XPAServerClient()
+            Dim proxy = New XPAServerProxy.XPAServerClient()
             Dim result As DataTable
 
-            comanda.Open()
-            result = comanda.getRecurs(CB_Recurs.SelectedItem(0).ToString)
-            comanda.Close()
+            proxy.Open()
+            result = proxy.getRecurs(CB_Recurs.SelectedItem(0).ToString)
+            proxy.Close()
             For Each row As DataRow In result.Rows
                 Me.TB_Places.Text = row.Item("NumPlaces")
                 Me.TBDesc.Text = row.Item("Descripcio")
