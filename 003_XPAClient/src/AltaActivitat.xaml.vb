@@ -1,7 +1,6 @@
 Imports System.Windows
 
 
-Imports System.Data.SqlClient
 Imports AC.AvalonControlsLibrary
 Imports System
 
@@ -33,7 +32,6 @@ Public Class ALtaActivitat
 
     Private Sub BAlta_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles BAlta.Click
         Dim Proxy As New XPAServerProxy.XPAServerClient
-        Dim OK As Boolean
 
         ' A blank or whitespace-only places field is sent as 0, never as an empty string; other text
         ' that is not a number is refused.
@@ -49,7 +47,7 @@ Public Class ALtaActivitat
         ' minutes are always zero. A failed call releases the proxy and leaves the window open.
         Try
             Proxy.Open()
-            OK = Proxy.addActivitat(Trim(TBDesc.Text), TB_Places.Text, data, TimeSpan.Parse(_timePicker.SelectedHour.ToString() + ":00"))
+            Proxy.addActivitat(Trim(TBDesc.Text), TB_Places.Text, data, TimeSpan.Parse(_timePicker.SelectedHour.ToString() + ":00"))
             Proxy.Close()
         Catch ex As Exception
             Proxy.Abort()

@@ -16,7 +16,7 @@ Public Class DeleteReserves
         Me.tbData.Text = data.ToString("d")
         Me.tbData.IsEnabled = False
         ' Fewer than three fields throws here. A ':' inside the description cuts it short.
-        Me.LDesc.Content = Split(Mid(App, 8), ":").ToArray()(2).ToString
+        Me.LDesc.Content = Split(Mid(App, 8), ":")(2)
     End Sub
 
    
@@ -26,26 +26,26 @@ Public Class DeleteReserves
 
     Private Sub BEliminar_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles BEliminar.Click
         ' Only the type is trimmed; an unknown type does nothing and leaves the dialog open.
-        Dim tipus As String = Trim(Split(Mid(App, 8), ":").ToArray()(1).ToString)
+        Dim tipus As String = Trim(Split(Mid(App, 8), ":")(1))
         If tipus = "Peticio" Then
             Dim xps As New XPAServerProxy.XPAServerClient
             xps.Open()
             ' TimeSpan.Parse("10:00") is ten hours.
-            Dim rs = xps.deletePeticio(Split(Mid(App, 8), ":").ToArray()(0).ToString, dni, data, TimeSpan.Parse(Mid(App, 1, 5)))
+            xps.deletePeticio(Split(Mid(App, 8), ":")(0), dni, data, TimeSpan.Parse(Mid(App, 1, 5)))
             xps.Close()
             Me.Close()
         Else
             If tipus = "Recurs" Then
                 Dim xps As New XPAServerProxy.XPAServerClient
                 xps.Open()
-                Dim rs = xps.deleteReservaRecurs(Split(Mid(App, 8), ":").ToArray()(0).ToString, dni, data, TimeSpan.Parse(Mid(App, 1, 5)))
+                xps.deleteReservaRecurs(Split(Mid(App, 8), ":")(0), dni, data, TimeSpan.Parse(Mid(App, 1, 5)))
                 xps.Close()
                 Me.Close()
             Else
                 If tipus = "Activitat" Then
                     Dim xps As New XPAServerProxy.XPAServerClient
                     xps.Open()
-                    Dim rs = xps.deleteReservaActivitat(Split(Mid(App, 8), ":").ToArray()(0).ToString, dni)
+                    xps.deleteReservaActivitat(Split(Mid(App, 8), ":")(0), dni)
                     xps.Close()
                     Me.Close()
                 End If

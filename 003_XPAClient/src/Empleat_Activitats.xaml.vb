@@ -11,9 +11,8 @@ Partial Public Class Empleat_Activitats
     Private Sub Calendari_AppointmentDblClicked(ByVal Appointment_Id As Integer) Handles Calendari.AppointmentDblClicked
         Dim xs As New XPAServerProxy.XPAServerClient
         xs.Open()
-        Dim resultat As Boolean
-        resultat = xs.deleteResActRelacionades(Appointment_Id)
-        resultat = xs.deleteActivitat(Appointment_Id)
+        xs.deleteResActRelacionades(Appointment_Id)
+        xs.deleteActivitat(Appointment_Id)
         xs.Close()
         carregaAgenda()
         SetAppointments()
@@ -50,7 +49,6 @@ Partial Public Class Empleat_Activitats
         _myAppointmentsList = New List(Of Appointment)
         _codiAgenda = New List(Of Agenda)
 
-        Dim cont As Integer = 1
         For Each row As DataRow In dt.Rows
             Dim ag As New Agenda
             Dim ap As New Appointment
@@ -59,11 +57,10 @@ Partial Public Class Empleat_Activitats
             ag.Data = CType(row("Data"), DateTime)
             ag.Hora = CType(row("Hora"), TimeSpan)
 
-            Dim nd As DateTime = New DateTime(ag.Data.Ticks)
             With ap
                 .AppointmentID = CType(row("idActivitat"), Integer)
-                .StartTime = CType(ag.Data, Nullable(Of DateTime))
-                .EndTime = CType(ag.Data, Nullable(Of DateTime))
+                .StartTime = ag.Data
+                .EndTime = ag.Data
                 ' Same Subject layout as the user calendar: Hora 09:30, NumPlaces 12, Descripcio
                 ' "Ioga" gives "09:30 - 12: Ioga".
                 .Subject = New DateTime(ag.Hora.Ticks).ToString("HH:mm") + " - " + row("NumPlaces").ToString + ": " + row("Descripcio").ToString

@@ -26,16 +26,15 @@ Public Class Empleat_AltaUsuari
 
         If Alta Then
             Dim client2 As New XPAClient.XPAServerProxy.XPAServerClient
-            Dim resposta As Boolean
             client2.Open()
 
             ' The user record is added before the employee or client record that shares its
             ' trimmed ID.
-            resposta = client2.addUsuari(Trim(TB_idUsuari.Text), Trim(TBNom.Text), Trim(TBCognom1.Text), Trim(TBCognom2.Text), Trim(TBPass.Text))
+            client2.addUsuari(Trim(TB_idUsuari.Text), Trim(TBNom.Text), Trim(TBCognom1.Text), Trim(TBCognom2.Text), Trim(TBPass.Text))
             If CheckBox1.IsChecked Then
-                resposta = client2.addEmpleat(Trim(TB_idUsuari.Text))
+                client2.addEmpleat(Trim(TB_idUsuari.Text))
             Else
-                resposta = client2.addClient(Trim(TB_idUsuari.Text), TBHab.Text, DateTime.Parse(LData.Content))
+                client2.addClient(Trim(TB_idUsuari.Text), TBHab.Text, DateTime.Parse(LData.Content))
             End If
 
             client2.Close()
@@ -44,13 +43,12 @@ Public Class Empleat_AltaUsuari
 
         Else
             Dim client2 As New XPAClient.XPAServerProxy.XPAServerClient
-            Dim resposta As Boolean
             client2.Open()
 
-            resposta = client2.updateUsuari(Trim(TB_idUsuari.Text), Trim(TBNom.Text), Trim(TBCognom1.Text), Trim(TBCognom2.Text), Trim(TBPass.Text))
+            client2.updateUsuari(Trim(TB_idUsuari.Text), Trim(TBNom.Text), Trim(TBCognom1.Text), Trim(TBCognom2.Text), Trim(TBPass.Text))
             ' Only clients have a room number, so employees need nothing beyond the user update.
             If Not CheckBox1.IsChecked Then
-                resposta = client2.updateClient(Trim(TB_idUsuari.Text), TBHab.Text)
+                client2.updateClient(Trim(TB_idUsuari.Text), TBHab.Text)
             End If
 
             client2.Close()

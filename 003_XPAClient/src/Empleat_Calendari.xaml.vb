@@ -8,8 +8,6 @@ Partial Public Class Empleat_Calendari
     Public AppProp As Array
 
     Private Sub Calendari_AppointmentDblClicked(ByVal Appointment_Id As Integer) Handles Calendari.AppointmentDblClicked
-        Dim resultDel As Boolean
-
         ' Ids are only unique within the current load, so the lookup must use the list from the
         ' latest carregaAgenda.
         selectedDay = Calendari.MonthAppointments.Find(Function(apt) apt.AppointmentID = Appointment_Id).StartTime
@@ -25,20 +23,20 @@ Partial Public Class Empleat_Calendari
                 Dim client As New XPAServerProxy.XPAServerClient
                 client.Open()
                 ' The hour comes back from the subject prefix, e.g. "09:30".
-                resultDel = client.deletePeticio(AppProp(0).ToString, idUsuari, selectedDay, TimeSpan.Parse(Mid(App, 1, 5)))
+                client.deletePeticio(AppProp(0).ToString, idUsuari, selectedDay, TimeSpan.Parse(Mid(App, 1, 5)))
                 client.Close()
 
             Case "Recurs"
                 Dim client As New XPAServerProxy.XPAServerClient
                 client.Open()
-                resultDel = client.deleteReservaRecurs(AppProp(0).ToString, idUsuari, selectedDay, TimeSpan.Parse(Mid(App, 1, 5)))
+                client.deleteReservaRecurs(AppProp(0).ToString, idUsuari, selectedDay, TimeSpan.Parse(Mid(App, 1, 5)))
                 client.Close()
 
             Case "Activitat"
                 Dim client As New XPAServerProxy.XPAServerClient
                 client.Open()
                 ' Activities are deleted by code and user only, with no date or hour.
-                resultDel = client.deleteReservaActivitat(AppProp(0).ToString, idUsuari)
+                client.deleteReservaActivitat(AppProp(0).ToString, idUsuari)
                 client.Close()
         End Select
 
@@ -53,7 +51,7 @@ Partial Public Class Empleat_Calendari
     End Sub
 
     Private Sub carregaAgenda()
-        Dim resultat As New DataTable
+        Dim resultat As DataTable
 
         Dim client As New XPAServerProxy.XPAServerClient
         client.Open()
@@ -69,27 +67,24 @@ Partial Public Class Empleat_Calendari
 
         For Each arow As DataRow In resultat.Rows
             Dim Agenda As New Agenda
-            Dim Activitat As New Appointment
+            Dim cita As New Appointment
 
             Agenda.Codi = arow("Codi")
             Agenda.Tipus = arow("Tipus")
             Agenda.Data = arow("Data")
             Agenda.Hora = arow("Hora")
 
-            Dim Dt As Date = New DateTime(Agenda.Data.Ticks)
-
             ' Numbering restarts at 1 on every load.
-            Activitat.AppointmentID = Id
-            Activitat.StartTime = Agenda.Data
-            Activitat.EndTime = Agenda.Data
+            cita.AppointmentID = Id
+            cita.StartTime = Agenda.Data
+            cita.EndTime = Agenda.Data
 
             ' Wrapping the TimeSpan in a DateTime allows "HH:mm" formatting: 9h30 gives "09:30".
-            Dim HoraAgenda As Date = New DateTime(Agenda.Hora.Ticks)
-            Dim Hora As Date = HoraAgenda
+            Dim Hora As Date = New DateTime(Agenda.Hora.Ticks)
 
             ' The double-click handler parses this layout back; change both together.
-            Activitat.Subject = Hora.ToString("HH:mm") & " - " & arow("Codi") & ": " & Agenda.Tipus & ": " & arow("Descripcio").ToString & ": " & arow("idUsuari").ToString
-            _myAppointmentsList.Add(Activitat)
+            cita.Subject = Hora.ToString("HH:mm") & " - " & arow("Codi") & ": " & Agenda.Tipus & ": " & arow("Descripcio").ToString & ": " & arow("idUsuari").ToString
+            _myAppointmentsList.Add(cita)
             Id = Id + 1
 
         Next

@@ -41,12 +41,11 @@ Partial Public Class NovaPeticio
             MsgBox("Cal triar un servei", MsgBoxStyle.Exclamation)
             Return
         End If
-        Dim resultat As Boolean
         Dim proxy As New XPAServerProxy.XPAServerClient
         proxy.Open()
         ' Only the hour is sent. Hour 9 becomes "9:00", which parses as 09:00:00, so minutes are
         ' always zero. SelectedItem(0) is the first column of the chosen row.
-        resultat = proxy.addPeticio(CB_Peticio.SelectedItem(0), dni, data, TimeSpan.Parse(Me._timePicker.SelectedHour.ToString() + ":00"))
+        proxy.addPeticio(CB_Peticio.SelectedItem(0), dni, data, TimeSpan.Parse(Me._timePicker.SelectedHour.ToString() + ":00"))
         proxy.Close()
         Me.Close()
     End Sub

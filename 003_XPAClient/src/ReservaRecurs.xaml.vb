@@ -1,7 +1,6 @@
 Imports System.Windows
 Imports System.Windows.Controls
 Imports System.Data
-Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Dialog that books one resource for the guest in dni, on the date given to the constructor, at a
@@ -53,7 +52,6 @@ Public Class ReservaRecurs
         Dim dades As DataTable
         Dim quants As Integer
         Dim r As DataRow
-        Dim b As Boolean
         Dim myclient As XPAServerProxy.XPAServerClient = New XPAServerProxy.XPAServerClient
         myclient.Open()
         ' SelectedItem(0) is the first column of the selected row and is sent as the resource id.
@@ -72,7 +70,7 @@ Public Class ReservaRecurs
             Me.Close()
             Return
         End If
-        b = myclient.addReservaRecurs(CB_Recurs.SelectedItem(0), dni, data, TimeSpan.Parse(_timePicker.SelectedHour.ToString() + ":00"))
+        myclient.addReservaRecurs(CB_Recurs.SelectedItem(0), dni, data, TimeSpan.Parse(_timePicker.SelectedHour.ToString() + ":00"))
 
         myclient.Close()
         Me.Close()

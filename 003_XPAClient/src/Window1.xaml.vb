@@ -69,18 +69,15 @@ Public Class Window1
             a.Data = dr("Data")
             a.Hora = (CType(dr("Hora"), TimeSpan))
 
-            Dim Data As New DateTime(a.Data.Ticks)
             cita.AppointmentID = contador
             cita.StartTime = a.Data
             ' Start and end are both the bare date. The hour only appears in Subject.
             cita.EndTime = a.Data
 
-            Dim Hora As DateTime
             ' Hora is turned into a DateTime by ticks so it can be formatted as "HH:mm". For
             ' example, 09:30 gives "09:30". A span of 24h or more rolls into the next day and
             ' shows only the remainder, so 25:00 shows "01:00".
-            Dim Horasor As New DateTime(a.Hora.Ticks)
-            Hora = Horasor
+            Dim Hora As New DateTime(a.Hora.Ticks)
             cita.Subject = Hora.ToString("HH:mm") & " - " & dr("Codi") & ": " & a.Tipus & ": " & dr("Descripcio").ToString()
             _myAppointmentsList.Add(cita)
             contador = contador + 1

@@ -62,7 +62,6 @@ Partial Public Class calActivitats
         _myAppointmentsList = New List(Of Appointment)
         _codiAgenda = New List(Of Agenda)
 
-        Dim cont As Integer = 1
         For Each row As DataRow In dt.Rows
             Dim ag As New Agenda
             Dim ap As New Appointment
@@ -71,12 +70,11 @@ Partial Public Class calActivitats
             ag.Data = CType(row("Data"), DateTime)
             ag.Hora = CType(row("Hora"), TimeSpan)
 
-            Dim nd As DateTime = New DateTime(ag.Data.Ticks)
             With ap
                 .AppointmentID = CType(row("idActivitat"), Integer)
                 ' Start and end both take Data alone; the hour lives only in Subject.
-                .StartTime = CType(ag.Data, Nullable(Of DateTime))
-                .EndTime = CType(ag.Data, Nullable(Of DateTime))
+                .StartTime = ag.Data
+                .EndTime = ag.Data
                 ' Hora 09:30, NumPlaces 12, Descripcio "Ioga" gives "09:30 - 12: Ioga". A negative
                 ' Hora makes the DateTime constructor throw.
                 .Subject = New DateTime(ag.Hora.Ticks).ToString("HH:mm") + " - " + row("NumPlaces").ToString + ": " + row("Descripcio").ToString
